@@ -193,7 +193,7 @@ Public Class MainIndicator
     End Property
 
     ' the indicators parameters
-    Public ReadOnly Property Parameters() As ParametersCollection
+    Public ReadOnly Property Parameters() As ParametersCollection Implements IIndicator.Parameters
         Get
             Return _Params
         End Get
@@ -266,7 +266,7 @@ Public Class MainIndicator
         ' loop through indicator parameters and replace the values in the template
         Dim param As IndicatorParameter
         SyncLock _Params
-            For Each param In _Params.SyncRoot.Values
+            For Each param In _Params.Values
                 ' ignore the private parameters for the formula
                 If param.IsPrivate = False Then
                     ' A private parameter's "@@" token stays in the text unless a prior
@@ -328,7 +328,7 @@ Public Class MainIndicator
 
 #Region " Public Proeprties "
     ' return this instance identifeir
-    Public Property ID() As Integer
+    Public Property ID() As Integer Implements IIndicator.ID
         Get
             Return _ID
         End Get
@@ -338,7 +338,7 @@ Public Class MainIndicator
     End Property
 
     ' return this instance name
-    Public Property Name() As String
+    Public Property Name() As String Implements IIndicator.Name
         Get
             Return _Name
         End Get
@@ -348,7 +348,7 @@ Public Class MainIndicator
     End Property
 
     ' return this instance short name
-    Public Property ShortName() As String
+    Public Property ShortName() As String Implements IIndicator.ShortName
         Get
             Return _ShortName
         End Get
@@ -358,7 +358,7 @@ Public Class MainIndicator
     End Property
 
     ' the sub indicators collection
-    Public ReadOnly Property SubIndicators() As SubIndicatorsCollection
+    Public ReadOnly Property SubIndicators() As SubIndicatorsCollection Implements IIndicator.SubIndicators
         Get
             Return _SubIndicators
         End Get
@@ -386,7 +386,7 @@ Public Class MainSubIndicator
 
 #Region " Public Properties "
     ' subindicator name
-    Public Property Name() As String
+    Public Property Name() As String Implements ISubIndicator.Name
         Get
             Return _Name
         End Get
@@ -396,7 +396,7 @@ Public Class MainSubIndicator
     End Property
 
     ' subindicator short name
-    Public Property ShortName() As String
+    Public Property ShortName() As String Implements ISubIndicator.ShortName
         Get
             Return _ShortName
         End Get
@@ -406,7 +406,7 @@ Public Class MainSubIndicator
     End Property
 
     ' the parent indicator
-    Public Property ParentIndicator() As IIndicator
+    Public Property ParentIndicator() As IIndicator Implements ISubIndicator.ParentIndicator
         Get
             Return _Parent
         End Get

@@ -10,6 +10,9 @@ Public Interface ISubIndicator
   ' value but intermediate (and volatile) value not occupying an entire column in the result table
   '"r" is also the only name that's handled by this method.
   Function ToFormula() As String
+  Property Name() As String
+  Property ShortName() As String
+  Property ParentIndicator() As IIndicator
 End Interface
 
 Public Interface IIndicator
@@ -24,4 +27,9 @@ Public Interface IIndicator
   ''' Shorter variant of GetNameID; the interface sets no length or format rule for it.
   ''' </summary>
   Function GetShortNameID() As String
+  Property ID() As Integer
+  Property Name() As String
+  Property ShortName() As String
+  ReadOnly Property Parameters() As ParametersCollection
+  ReadOnly Property SubIndicators() As SubIndicatorsCollection
 End Interface

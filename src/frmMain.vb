@@ -342,15 +342,15 @@ Public Class frmMain
     ''' <summary>
     ''' Remembers which logic list the Remove, Up and Down buttons should act on.
     ''' </summary>
-    Private Sub lstBuyLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstBuyLogics.GotFocus
+    Private Sub lstBuyLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstBuyLogics.GotFocus, lstBuyLogics.Enter
         _lstLastFocus = CType(sender, ListView)
     End Sub
 
-    Private Sub lstSellLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSellLogics.GotFocus
+    Private Sub lstSellLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSellLogics.GotFocus, lstSellLogics.Enter
         _lstLastFocus = CType(sender, ListView)
     End Sub
 
-    Private Sub lstCloseLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCloseLogics.GotFocus
+    Private Sub lstCloseLogics_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCloseLogics.GotFocus, lstCloseLogics.Enter
         _lstLastFocus = CType(sender, ListView)
     End Sub
 
