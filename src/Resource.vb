@@ -42,7 +42,7 @@ Public Class Resource
         Dim stream As Stream = GetStream(name, asm)
         ' creating the bitmap object
         GetBitmap = New Bitmap(stream)
-        stream.Close()
+        ' The stream stays open: GDI+ reads from it for as long as the bitmap lives.
     End Function
 
     ' A method for getting the embedded resource as image
@@ -51,7 +51,7 @@ Public Class Resource
         Dim stream As Stream = GetStream(name, asm)
         ' creating the image object
         GetImage = Image.FromStream(stream)
-        stream.Close()
+        ' The stream stays open: GDI+ reads from it for as long as the image lives.
     End Function
 
     ' A method for getting the embedded resource as a collection of bytes
@@ -64,6 +64,7 @@ Public Class Resource
         ReDim array(CInt(stream.Length) - 1)
         ' reading from the stream to the array
         stream.Read(array, 0, CInt(stream.Length))
+        stream.Close()
         Return array
     End Function
 

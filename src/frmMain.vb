@@ -290,7 +290,7 @@ Public Class frmMain
             End If
         End If
         ' Focus goes back to the list so it stays the target of the next move or remove click.
-        _lstLastFocus.Focus()
+        If Not _lstLastFocus Is Nothing Then _lstLastFocus.Focus()
     End Sub
 
     Private Sub btnMoveDownLogic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveDownLogic.Click
@@ -303,7 +303,7 @@ Public Class frmMain
                 item.Selected = True
             End If
         End If
-        _lstLastFocus.Focus()
+        If Not _lstLastFocus Is Nothing Then _lstLastFocus.Focus()
     End Sub
 
     Private Sub UpdateButtonsState()
@@ -316,9 +316,9 @@ Public Class frmMain
                 btnMoveUpLogic.Enabled = True
                 btnMoveDownLogic.Enabled = True
             Else
-                btnRemLogic.Enabled = True
-                btnMoveUpLogic.Enabled = True
-                btnMoveDownLogic.Enabled = True
+                btnRemLogic.Enabled = False
+                btnMoveUpLogic.Enabled = False
+                btnMoveDownLogic.Enabled = False
             End If
         Else
             btnRemLogic.Enabled = True
