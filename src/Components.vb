@@ -286,29 +286,29 @@ Public Class MainIndicator
     Public Function Clone() As Object Implements System.ICloneable.Clone
         ' The ID is copied, so the clone's GetShortNameID equals the source's. Give it a new
         ' ID before adding both with UseID, or Add throws.
-        Dim strNewIndicator As New MainIndicator(_ID, _Name, _ShortName, _FormulaTemplate)
-        strNewIndicator.IsRedefinable = IsRedefinable
+        Dim newIndicator As New MainIndicator(_ID, _Name, _ShortName, _FormulaTemplate)
+        newIndicator.IsRedefinable = IsRedefinable
 
         ' copy all indicator's parameters
         Dim p As IndicatorParameter
         For Each p In Parameters.Values
             ' Each parameter is cloned, so editing the copy's values leaves the source's
             ' formula unchanged.
-            strNewIndicator.Parameters.Add(p.Clone())
+            newIndicator.Parameters.Add(p.Clone())
         Next
 
         ' let's clone all indicator's sub indicators too
-        Dim subSubIndicator As ISubIndicator
-        For Each subSubIndicator In SubIndicators.Values
-            Dim strNewSubSubIndicator As ISubIndicator = subSubIndicator.Clone()
+        Dim subIndicator As ISubIndicator
+        For Each subIndicator In SubIndicators.Values
+            Dim newSubIndicator As ISubIndicator = subIndicator.Clone()
             ' Cloned sub indicators still point at the old parent. Repointing them here makes
             ' their formulas use the copy's parameters.
-            strNewSubSubIndicator.ParentIndicator = strNewIndicator
-            strNewIndicator.SubIndicators.Add(strNewSubSubIndicator)
+            newSubIndicator.ParentIndicator = newIndicator
+            newIndicator.SubIndicators.Add(newSubIndicator)
         Next
 
         ' return the object
-        Return strNewIndicator
+        Return newIndicator
     End Function
 
     ' return this instance name plus its identifeir (Name (ID))
@@ -464,14 +464,14 @@ Public Class MainSubIndicator
     ' returns cloned object
     Public Function Clone() As Object Implements System.ICloneable.Clone
         ' The clone keeps the same parent. MainIndicator.Clone reassigns it afterwards.
-        Dim strNewSub As New MainSubIndicator(_Parent, _Name)
+        Dim newSub As New MainSubIndicator(_Parent, _Name)
 
-        strNewSub.ShortName = _ShortName
+        newSub.ShortName = _ShortName
         ' The prior parameter collection is shared, not copied, so changing it on the clone
         ' also changes the source.
-        strNewSub._PriorParams = _PriorParams
+        newSub._PriorParams = _PriorParams
 
-        Return strNewSub
+        Return newSub
 
     End Function
 #End Region
@@ -841,7 +841,7 @@ Public Class MQLInterpreter
         End With
 
         ' building constants, variables and indicators settup
-        Dim strIndicatorsS As String
+        Dim strIndicatorsSetup As String
         Dim strIndicatorVar As String
 
         Dim variableList As New ArrayList()
@@ -859,7 +859,7 @@ Public Class MQLInterpreter
                 variableList.Add(strIndicatorVar & "(0)")
 
                 ' add the indicators set-up line to the indicators setup placeholder
-                strIndicatorsS = strIndicatorsS & strIndicatorVar & " = " & subInd.ToFormula & ";" & vbCrLf
+                strIndicatorsSetup = strIndicatorsSetup & strIndicatorVar & " = " & subInd.ToFormula & ";" & vbCrLf
             Next
         Next
 
@@ -870,7 +870,7 @@ Public Class MQLInterpreter
         sbCode.Replace(_strVariables, String.Join(",", CType(variableList.ToArray(GetType(String)), String())))
         ' With no required indicators this stays Nothing. StringBuilder.Replace then removes
         ' the placeholder.
-        sbCode.Replace(_strIndicatorsSetup, strIndicatorsS)
+        sbCode.Replace(_strIndicatorsSetup, strIndicatorsSetup)
 
         ' now bulding logics
         sbCode.Replace(_strBuyLogics, ParseLogics(BuyLogics))
