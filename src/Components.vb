@@ -829,12 +829,12 @@ Public Class MQLInterpreter
         Dim sbCode As New System.Text.StringBuilder(CodeTemplate)
 
         With Variables
-            sbCode.Replace(_strAuthor, Variables.Author)
-            sbCode.Replace(_strSystemName, Variables.SystemName)
-            sbCode.Replace(_strDefaultLots, CStr(Variables.DefaultLots))
-            sbCode.Replace(_strDefaultSL, CStr(Variables.DefaultSL))
-            sbCode.Replace(_strDefaultTP, CStr(Variables.DefaultTP))
-            sbCode.Replace(_strDefaultTrailingStop, CStr(Variables.DefaultTrailingStop))
+            sbCode.Replace(_strAuthor, .Author)
+            sbCode.Replace(_strSystemName, .SystemName)
+            sbCode.Replace(_strDefaultLots, CStr(.DefaultLots))
+            sbCode.Replace(_strDefaultSL, CStr(.DefaultSL))
+            sbCode.Replace(_strDefaultTP, CStr(.DefaultTP))
+            sbCode.Replace(_strDefaultTrailingStop, CStr(.DefaultTrailingStop))
             ' Application.ProductVersion is the version of the running Windows Forms
             ' application.
             sbCode.Replace(_strAppVersion, Application.ProductVersion)
@@ -938,9 +938,8 @@ Public Class MQLInterpreter
     End Function
 
     Private Function GetSubIndicatorScreenName(ByVal SubIndicator As ISubIndicator) As String
-        Dim RetParent As IIndicator = SubIndicator.ParentIndicator
         ' For short name "MA", ID 3 and sub indicator "Current" this gives "MA (3) Current".
-        Return RetParent.GetShortNameID() & " " & SubIndicator.Name
+        Return SubIndicator.ParentIndicator.GetShortNameID() & " " & SubIndicator.Name
     End Function
 
     Private Function GetSubIndicatorVariableName(ByVal SubIndicator As ISubIndicator) As String

@@ -73,7 +73,7 @@ Public Class frmIndicator
                     .Size = New Size(120, 16)
                     .TextAlign = ContentAlignment.MiddleRight
                 End With
-                Dim ctlValue As New Control
+                Dim ctlValue As Control
                 ' With no value range, the value is typed freely as digits, at most 6; otherwise
                 ' it must be picked from the list.
                 If Param.ValueRange Is Nothing OrElse Param.ValueRange.Length = 0 Then

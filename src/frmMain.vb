@@ -94,7 +94,7 @@ Public Class frmMain
             Dim newIndicator As IIndicator
             ' The catalogue entry is cloned, so each added indicator keeps its own parameters and
             ' ID. The same catalogue indicator can then be added several times.
-            newIndicator = CType(CType(Indicator, ICloneable).Clone, IIndicator)
+            newIndicator = CType(Indicator.Clone, IIndicator)
             ' The counter is only advanced once the add is confirmed. Cancelling the dialog
             ' therefore does not use up an ID.
             newIndicator.ID = _IDCounter + 1
@@ -113,7 +113,7 @@ Public Class frmMain
                 End SyncLock
             Else
                 ' A clone that was never added is disposed here, because nothing else holds it.
-                CType(newIndicator, IDisposable).Dispose()
+                newIndicator.Dispose()
             End If
         End If
     End Sub
@@ -279,10 +279,8 @@ Public Class frmMain
         If Not _lstLastFocus Is Nothing AndAlso _lstLastFocus.SelectedItems.Count > 0 Then
             Dim item As ListViewItem
             item = _lstLastFocus.SelectedItems(0)
-            Dim i As Integer
-            i = item.Index
 
-            If i > 0 Then
+            If item.Index > 0 Then
                 SwapListItems(_lstLastFocus, item.Index, item.Index - 1)
                 ' The selected item is the object that moved, so reselecting it keeps the
                 ' selection on the logic that was just moved.
@@ -372,13 +370,9 @@ Public Class frmMain
 
         ' Buy, sell and close logics are handed over in list order, so their order on screen is
         ' the order the interpreter receives.
-        Dim buy, close, sell As BooleanLogic()
-        buy = Me.GetLogicsFromListView(Me.lstBuyLogics)
-        _Interpreter.BuyLogics = buy
-        sell = Me.GetLogicsFromListView(Me.lstSellLogics)
-        _Interpreter.SellLogics = sell
-        close = Me.GetLogicsFromListView(lstCloseLogics)
-        _Interpreter.CloseLogics = close
+        _Interpreter.BuyLogics = Me.GetLogicsFromListView(Me.lstBuyLogics)
+        _Interpreter.SellLogics = Me.GetLogicsFromListView(Me.lstSellLogics)
+        _Interpreter.CloseLogics = Me.GetLogicsFromListView(lstCloseLogics)
 
         Return _Interpreter.Interpret()
     End Function
@@ -391,11 +385,9 @@ Public Class frmMain
             result = New System.Collections.ArrayList
 
             Dim item As ListViewItem
-            Dim log As BooleanLogic
             SyncLock lv
                 For Each item In lv.Items
-                    log = CType(item.Tag, BooleanLogic)
-                    result.Add(log)
+                    result.Add(item.Tag)
                 Next
             End SyncLock
 
