@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' One test a job of ../shared/JOBS.md, driven through frmMain as a user drives it.
+''' One test for each task a user does, driven through frmMain as a user drives it.
 ''' </summary>
 Public Class JobTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules that the jobs rest on: the catalogue, formulas, copies, keys, conditions and names.
+''' The rules that those tasks rest on: the catalogue, formulas, copies, keys, conditions and names.
 ''' </summary>
 Public Class RuleTests
 
